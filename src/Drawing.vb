@@ -17,6 +17,27 @@ Public Class Drawing
 
   End Sub
 
+  Public Const tip_size As Integer = 37 '1マスの大きさ、Form1のクリックも使う
+
+  ''' <summary>
+  ''' Draws the grid, the reach marks, the party in blue and the enemies in red.
+  ''' </summary>
+  Public Sub Draw_Graphics(ByVal g As Graphics)
+    Dim x, y As Integer
+    For x = 0 To 15
+      For y = 0 To 15
+        If tipstate(x, y).actor_on And tipstate(x, y).chara_number <= 4 Then
+          g.FillRectangle(Brushes.RoyalBlue, x * tip_size, y * tip_size, tip_size, tip_size)
+        ElseIf tipstate(x, y).actor_on Then
+          g.FillRectangle(Brushes.Red, x * tip_size, y * tip_size, tip_size, tip_size)
+        ElseIf tipstate(x, y).actor_move_enable Then
+          g.FillRectangle(Brushes.DarkGreen, x * tip_size, y * tip_size, tip_size, tip_size)
+        End If
+        g.DrawRectangle(Pens.Gray, x * tip_size, y * tip_size, tip_size, tip_size)
+      Next
+    Next
+  End Sub
+
   Public Sub battle_drawing()
 
 
