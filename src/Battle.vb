@@ -112,7 +112,7 @@ Public Class Battle
     drawings(to_x, to_y).chara_number = turn_chara
 
     If best = 1 Then
-      ' Party_Action.Atttack's rule: at least 1, HP not below 0.
+      ' Party_Action.Attack's rule: at least 1, HP not below 0.
       d = enemy.Strong - target.Defend
       If d <= 0 Then d = 1
       target.HP -= d

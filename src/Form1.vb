@@ -83,7 +83,7 @@ Public Class Form1
      ElseIf commands.attack_select_on Then
         commands.attack_select_on = False
         If tip.actor_on And tip.chara_number >= 5 And Math.Abs(clickx - member.p_x) + Math.Abs(clicky - member.p_y) = 1 Then
-           Party_actions.Atttack(battle.turn_chara, tip.chara_number)
+           Party_actions.Attack(battle.turn_chara, tip.chara_number)
            Mon1_HP.Text = party.chara_state(5).HP
            Mon1_HP.Refresh()
            commands.command_select(1)

@@ -6,7 +6,7 @@ Public Class Party_Action
     partys = party
 
   End Sub
-  Public Sub Atttack(ByVal x As Integer, ByVal y As Integer)
+  Public Sub Attack(ByVal x As Integer, ByVal y As Integer)
 
     damage = partys.party_state(x).Strong - partys.chara_state(y).Defend
 
