@@ -10,7 +10,7 @@ Public Class Battle
   Dim click_x, click_y As Integer
   Public party_turn_on As Boolean
   Public test As Integer
-  Dim rr As Random
+  Dim random As Random
   Public battle_on As Boolean
   Dim TT As Turn_Table
 
@@ -22,7 +22,7 @@ Public Class Battle
     For i = 0 To 9
       chara(i) = partys.chara_state(i)
     Next
-    rr = New Random
+    random = New Random
   End Sub
 
   ''' <summary>
@@ -90,7 +90,7 @@ Public Class Battle
       If chara(i).exists Then targets.Add(chara(i))
     Next
     Dim enemy As Actor = chara(turn_chara)
-    Dim target As Actor = targets(rr.Next(targets.Count))
+    Dim target As Actor = targets(random.Next(targets.Count))
 
     Dim to_x As Integer = enemy.p_x
     Dim to_y As Integer = enemy.p_y
