@@ -19,12 +19,10 @@ Public Class Battle_table
     ' Runs only off the party's turn: an enemy acts, then turn_WHO picks the next, until the party
     ' is up.
     If Not battles.party_turn_on Then
-      If Not battles.party_turn_on Then
-        While Not battles.party_turn_on
-          battles.enemy_battle_action()
-          battles.turn_WHO()
-        End While
-      End If
+      While Not battles.party_turn_on
+        battles.enemy_battle_action()
+        battles.turn_WHO()
+      End While
       TT.battle_on = True
       TT.comm_on = False
     End If
