@@ -42,7 +42,7 @@ Public Class Drawing
 
 
   End Sub
-  Default Public Property [Tip_State](ByVal x As Integer, ByVal y As Integer) As Battle_Tip
+  Default Public Property Tip_State(ByVal x As Integer, ByVal y As Integer) As Battle_Tip
 
     Get
       Return tipstate(x, y)
